@@ -1,0 +1,40 @@
+Imports System.Runtime.InteropServices
+Imports System.Data.SqlServerCe
+Imports System.IO
+
+Public Class PlaySound
+
+    <DllImport("coredll.dll", EntryPoint:="PlaySoundW")> _
+    Private Shared Function PlaySoundW(ByVal szSound() As Byte, _
+               ByVal hMod As IntPtr, ByVal playSoundFlags As Integer) As Integer
+    End Function
+
+    Public Shared Sub MenuPop()
+        Dim SoundStream As System.IO.Stream
+        Dim Sound() As Byte
+        Dim Asm As System.Reflection.Assembly
+        Asm = System.Reflection.Assembly.GetExecutingAssembly()
+        ' The name must be the root namespace plus the embedded file name, matching exactly.
+        SoundStream = Asm.GetManifestResourceStream("EasyFinance.MenuPop.wav")
+
+        ' ReDim's bound is the last index, so a 1000-byte file gives 1001 elements.
+        ReDim Sound(CInt(SoundStream.Length)) ' Ensure Null terminated.
+        SoundStream.Read(Sound, 0, CInt(SoundStream.Length))
+        ' &H5 is SND_MEMORY (&H4) plus SND_ASYNC (&H1), so Sound holds the WAV data itself and
+        ' the call returns at once.
+        PlaySoundW(Sound, IntPtr.Zero, &H5)
+    End Sub
+
+    Public Shared Sub ClickItem()
+        Dim SoundStream As System.IO.Stream
+        Dim Sound() As Byte
+        Dim Asm As System.Reflection.Assembly
+        Asm = System.Reflection.Assembly.GetExecutingAssembly()
+        SoundStream = Asm.GetManifestResourceStream("EasyFinance.hwandsw.wav")
+
+        ReDim Sound(CInt(SoundStream.Length)) ' Ensure Null terminated.
+        SoundStream.Read(Sound, 0, CInt(SoundStream.Length))
+        PlaySoundW(Sound, IntPtr.Zero, &H5)
+    End Sub
+
+End Class
