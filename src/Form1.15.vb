@@ -146,7 +146,7 @@ Partial Public Class Form1
 
                 sqlEng.Dispose()
                 sqlEng = Nothing
-                Dim strSerial = Year(Now) Mod 30 & Second(Now) & Month(Now) * 37 Mod 15 & Mid(Day(Now) * 3827, 2, 3) & Day(Now())
+                Dim strSerial = Year(Now) Mod 30 & Second(Now) & Month(Now) * 37 Mod 15 & Mid(DateAndTime.Day(Now) * 3827, 2, 3) & DateAndTime.Day(Now())
                 sTemp = ConvertDateToDBFormat(DateValue(Now))
                 sTemp = Mid(sTemp, 1, Len(sTemp) - 9)
                 ExecuteSQLCommand("INSERT INTO owner(SerialNo,DateInstalled,IsRegistered1,IsRegistered2,F4,F5,F6,F7,F8,F9,flgDisableEasyFinanceAsTrialExpired) VALUES ('" & strSerial & "','" & sTemp & "','False','False','4','5','6','7','8','9','10')")
@@ -180,7 +180,7 @@ Partial Public Class Form1
         Else
             sTemp = ConvertDateToDBFormat(DateValue(Now))
             sTemp = Mid(sTemp, 1, Len(sTemp) - 9)
-            nDays = DateDiff(DateInterval.Day, custCode, sTemp)
+            nDays = DateDiff(DateInterval.Day, CDate(custCode), CDate(sTemp))
             If nDays > 7 Then
                 nDays = 7
             End If

@@ -339,7 +339,7 @@ Partial Public Class Form1
         ' A fresh bitmap is loaded from the embedded resource on every call, so the bar starts
         ' unfilled.
         STREAM_GENERAL = ASM_GENERAL.GetManifestResourceStream("EasyFinance.pb02.gif")
-        objProgressBarBitmap = New Bitmap(STREAM_GENERAL)
+        objProgressBarBitmap = New Bitmap(New Bitmap(STREAM_GENERAL))
         objProgressBar = Graphics.FromImage(objProgressBarBitmap)
         picProgressBar.Image = objProgressBarBitmap
         fraProgressBar.Visible = True

@@ -120,6 +120,12 @@ Partial Public Class Form1
     Dim flgDatabaseDidntExist As Boolean
     Dim intMemorySelected As Integer
     Dim intMemorisedDisplayType As Integer
+    Enum enumTab
+        enumTab_Params
+        enumTab_Results
+        enumTab_Chart
+        enumTab_Graph
+    End Enum
     Dim InvFlgEqualsWasLastButtonPressed As Boolean
     Dim A1 As Double
     Dim A2 As Double
@@ -318,17 +324,6 @@ Partial Public Class Form1
     Dim objDisplayBitmap_FinCalcObject As System.Drawing.Bitmap
     Dim objDisplay_InvestObject As System.Drawing.Graphics
     Dim objDisplayBitmap_InvestObject As System.Drawing.Bitmap
-    ''' <summary>
-    ''' coredll.dll is the Windows CE system library that exports these window functions. FindWindow
-    ''' returns 0 when no window matches, and passing Nothing for either array leaves that criterion
-    ''' unchecked.
-    ''' </summary>
-    Declare Function FindWindow Lib "coredll.dll" (ByVal className As Char(), ByVal WindowsName As Char()) As Integer
-    ''' <summary>
-    ''' Takes the handle FindWindow returned. It returns False when the window could not be brought
-    ''' to the front, so a 0 handle gives False rather than an exception.
-    ''' </summary>
-    Declare Function SetForegroundWindow Lib "coredll.dll" (ByVal hwnd As Integer) As Boolean
 
     Dim iPRY As Integer
     Dim iPCX As Integer

@@ -4,11 +4,6 @@ Imports System.IO
 
 Public Class PlaySound
 
-    <DllImport("coredll.dll", EntryPoint:="PlaySoundW")> _
-    Private Shared Function PlaySoundW(ByVal szSound() As Byte, _
-               ByVal hMod As IntPtr, ByVal playSoundFlags As Integer) As Integer
-    End Function
-
     Public Shared Sub MenuPop()
         Dim SoundStream As System.IO.Stream
         Dim Sound() As Byte
