@@ -71,10 +71,9 @@ Partial Public Class Form1
                 dblRate = dblRate / 100 'convert to decimalpercentage.
                 dblRate = dblRate / 12 'convert to monthlypercentage.
                 dblPayment = CDbl(strLblPAYMENT)
-                ' With these signs, NPer returns a negative count when the payment exceeds one
-                ' month's interest, so the next line negates it.
-                dblTerm = NPer((-dblRate), dblPayment, dblAmount)
-                dblTerm = -(dblTerm)
+                ' The payment is passed as money out and the amount as money received, as in the
+                ' PV and Pmt cases, so NPer returns the positive number of months.
+                dblTerm = NPer(dblRate, -dblPayment, dblAmount)
                 ' A fractional term is cut down to whole months and the payment is recomputed to
                 ' fit. For example, 95.4 months becomes 95 with a slightly larger payment.
                 ' flgAdjusted makes the sub show the notice at the end.
