@@ -51,13 +51,13 @@ Partial Public Class Form1
                     '... Divide
                     InvStrThisValue = txtInvPayment2.Text
                     ' Only the divisor is checked. On zero the accumulator is not divided, the
-                    ' warning is shown and cmdClear is called, and the key still finishes by
+                    ' warning is shown and InvCmdClear is called, and the key still finishes by
                     ' storing "/".
                     If Not CDbl(InvStrThisValue) = 0 Then
                         InvStrLastValue = CDbl(InvStrLastValue) / CDbl(InvStrThisValue)
                     Else
                         MsgBox("Cannot divide by zero !", MsgBoxStyle.Exclamation, "EasyFinance")
-                        cmdClear()
+                        InvCmdClear()
                     End If
                     ' Resets here come from FormatNumber, so they follow the culture ("0,00" under
                     ' a comma separator). The other operator keys store the literal "0.00", and
@@ -124,12 +124,12 @@ Partial Public Class Form1
                     '... Divide
                     InvStrThisValue = txtInvPayment2.Text
                     ' After a zero divisor the boxes below show InvStrLastValue as it stands after
-                    ' cmdClear, not a quotient.
+                    ' InvCmdClear, not a quotient.
                     If Not CDbl(InvStrThisValue) = 0 Then
                         InvStrLastValue = CDbl(InvStrLastValue) / CDbl(InvStrThisValue)
                     Else
                         MsgBox("Cannot divide by zero !", MsgBoxStyle.Exclamation, "EasyFinance")
-                        cmdClear()
+                        InvCmdClear()
                     End If
                     InvStrThisValue = InvStrLastValue
                     txtInvPayment.Text = InvStrLastValue
@@ -193,7 +193,7 @@ Partial Public Class Form1
                         InvStrLastValue = CDbl(InvStrLastValue) / CDbl(InvStrThisValue)
                     Else
                         MsgBox("Cannot divide by zero !", MsgBoxStyle.Exclamation, "EasyFinance")
-                        cmdClear()
+                        InvCmdClear()
                     End If
                     InvStrThisValue = "0.00"
             End Select
@@ -251,7 +251,7 @@ Partial Public Class Form1
                         InvStrLastValue = CDbl(InvStrLastValue) / CDbl(InvStrThisValue)
                     Else
                         MsgBox("Cannot divide by zero !", MsgBoxStyle.Exclamation, "EasyFinance")
-                        cmdClear()
+                        InvCmdClear()
                     End If
                     InvStrThisValue = "0.00"
             End Select
@@ -308,7 +308,7 @@ Partial Public Class Form1
                         InvStrLastValue = CDbl(InvStrLastValue) / CDbl(InvStrThisValue)
                     Else
                         MsgBox("Cannot divide by zero !", MsgBoxStyle.Exclamation, "EasyFinance")
-                        cmdClear()
+                        InvCmdClear()
                     End If
                     InvStrThisValue = "0.00"
             End Select
@@ -612,9 +612,9 @@ Partial Public Class Form1
             New_Invest()
             InvestKeypad_CLS()
             flgInvestNewGreen = False
-            objDisplay_InvestObject.DrawImage(PERSISTENT_BITMAP_NewRed, 131, 187)
+            objDisplay_InvestObject.DrawImage(PERSISTENT_BITMAP_NewRed, 126, 20)
 
-            objDisplay_InvestObject.DrawImage(PERSISTENT_BITMAP_GoRed, 173, 187)
+            objDisplay_InvestObject.DrawImage(PERSISTENT_BITMAP_GoRed, 168, 20)
             Display_InvestKeypad()
             Display_Invest_Frames()
             fraMemory.Visible = False

@@ -86,10 +86,9 @@ Partial Public Class Form1
                 dblRate = dblRate / 100 'strLblInvestRate holds the yearly rate percentage.
                 dblRate = dblRate / 12 'dblRate now holds the monthly rate.
                 dblPayment = CDbl(strLblInvestPayment)
-                dblTerm = NPer(-dblRate, dblPayment, 0, dblAmount)
-                ' The sign is flipped so the term is a positive month count for the checks and
-                ' loop below.
-                dblTerm = -dblTerm
+                ' The payment goes in as negative and the amount comes back as positive, as in the
+                ' FV and Pmt cases, so NPer returns the positive month count.
+                dblTerm = NPer(dblRate, -dblPayment, 0, dblAmount)
                 ' A fractional term is cut down to whole months, not rounded. The payment is then
                 ' recalculated so the same target is still reached in fewer months, which makes it
                 ' slightly higher. For example, 24.6 months becomes 24.
