@@ -31,10 +31,18 @@ Public Class FormDriver
         Application.DoEvents()
     End Sub
 
-    ' Clicks at x, y on the named picture box, as the mouse would.
+    ' Clicks at x, y on the named picture box, as the mouse would: the press goes to the topmost
+    ' visible control there, which is another where a panel covers that part of the picture.
     Public Sub Click(ByVal picture As String, ByVal x As Integer, ByVal y As Integer)
-        Dim box As Control = Control(Of Control)(picture)
-        GetType(Control).GetMethod("OnMouseDown", Any).Invoke(box, {New MouseEventArgs(MouseButtons.Left, 1, x, y, 0)})
+        Dim screen As Drawing.Point = Control(Of Control)(picture).PointToScreen(New Drawing.Point(x, y))
+        Dim target As Control = Nothing
+        Dim child As Control = Form
+        Do
+            target = child
+            child = target.GetChildAtPoint(target.PointToClient(screen), GetChildAtPointSkip.Invisible)
+        Loop While child IsNot Nothing
+        Dim point As Drawing.Point = target.PointToClient(screen)
+        GetType(Control).GetMethod("OnMouseDown", Any).Invoke(target, {New MouseEventArgs(MouseButtons.Left, 1, point.X, point.Y, 0)})
         Application.DoEvents()
     End Sub
 
