@@ -145,6 +145,10 @@ Private Sub picFinFunctions_MouseDown(ByVal sender As Object, ByVal e As System.
    End Sub
 
    Private Sub FinCmd0()
+        If txtFinPayment.Text = "0.000000" Or txtFinPayment.Text = "0,000000" Then
+            Fin_decimal_point = False
+            txtFinPayment.Text = ""
+        End If
       txtFinPayment.Text = txtFinPayment.Text + "0"
       FinUpdate2()
       FinUpdate_Box()

@@ -170,6 +170,7 @@ Partial Public Class Form1
         ' box instead.
         StoreValue(Box_Selected)
         Box_Selected = 1
+        Fin_decimal_point = False
         ' Both text boxes are cleared so the next keypad entry builds the new box's value from
         ' scratch.
         txtFinPayment.Text = ""
@@ -180,6 +181,7 @@ Partial Public Class Form1
 
         StoreValue(Box_Selected)
         Box_Selected = 2
+        Fin_decimal_point = False
         txtFinPayment.Text = ""
         txtFinPayment2.Text = ""
 
@@ -188,6 +190,7 @@ Partial Public Class Form1
 
         StoreValue(Box_Selected)
         Box_Selected = 3
+        Fin_decimal_point = False
         txtFinPayment.Text = ""
         txtFinPayment2.Text = ""
 
@@ -196,6 +199,7 @@ Partial Public Class Form1
   
         StoreValue(Box_Selected)
         Box_Selected = 4
+        Fin_decimal_point = False
         txtFinPayment.Text = ""
         txtFinPayment2.Text = ""
 
@@ -204,6 +208,7 @@ Partial Public Class Form1
 
         StoreValue(Box_Selected)
         Box_Selected = 5
+        Fin_decimal_point = False
         txtFinPayment.Text = ""
         txtFinPayment2.Text = ""
 
@@ -285,9 +290,11 @@ Partial Public Class Form1
                     strFinCalcBalance = FormatNumber(Rate(CDbl(strLblVariable1), CDbl(strLblVariable2), CDbl(strLblVariable3), CDbl(strLblVariable4), 1, 0.1), 6, TriState.True, TriState.False, TriState.False)
                 End If
             Case Is = 9 ' MIRR() - Modified Internal Rate of Return
-                ' Inputs one and three are the finance and reinvestment rates. The cash flows come
-                ' from Fn_Variable_9_Values.
-                strFinCalcBalance = FormatNumber(MIRR(Fn_Variable_9_Values, CDbl(strLblVariable1), CDbl(strLblVariable3)), 6, TriState.True, TriState.False, TriState.False)
+                ' Inputs one and three are the finance and reinvestment rates. The cash flows are
+                ' the Fn_Variable_9_Pointer values that V+ added to Fn_Variable_9_Values.
+                Dim Fn_Variable_9_Added(Fn_Variable_9_Pointer - 1) As Double
+                Array.Copy(Fn_Variable_9_Values, Fn_Variable_9_Added, Fn_Variable_9_Pointer)
+                strFinCalcBalance = FormatNumber(MIRR(Fn_Variable_9_Added, CDbl(strLblVariable1), CDbl(strLblVariable3)), 6, TriState.True, TriState.False, TriState.False)
             Case Is = 10 ' SLN() - Straight Line Depreciation function
                 strFinCalcBalance = FormatNumber(SLN(CDbl(strLblVariable1), CDbl(strLblVariable2), CDbl(strLblVariable3)), 6, TriState.True, TriState.False, TriState.False)
             Case Is = 11 ' NPer() - Number of periods
