@@ -383,7 +383,7 @@ Partial Public Class Form1
     End Sub
 
     Public Sub Draw_Bar3(ByVal iY As Integer, ByVal iYH As Integer, ByVal iXS As Integer, ByVal strLabel As String, ByVal intLabel As Integer)
-        objDisplay_GraphObject.FillRectangle(GraphBrushMedium, iXS, iY + 1, 6, iYH)
+        objDisplay_GraphObject.FillRectangle(GraphBrushMedium, iXS, Min(iY + 1, iY + 1 + iYH), 6, Abs(iYH))
         ' The tick is centred under the 6-pixel bar and sits just below the frame's bottom edge at
         ' y=152.
         objDisplay_GraphObject.DrawLine(GraphPenGray, iXS + 3, 154, iXS + 3, 157)
