@@ -7,6 +7,8 @@ Public Class ToolbarMemoryTests
     ' The x of the parameters, table, chart, graph, help and power keys on the toolbar.
     Private Const Params As Integer = 20, Amort As Integer = 60, Chart As Integer = 100, Graph As Integer = 140, Help As Integer = 180, Power As Integer = 220
 
+    Private ReadOnly Loan As New LoanTests(), Invest As New InvestTests()
+
     ' The control that a user sees in the middle of the frames' area.
     Private Shared Function Shown(ByVal driver As FormDriver) As Control
         Return driver.Form.GetChildAtPoint(New Point(120, 140), GetChildAtPointSkip.Invisible)
@@ -41,11 +43,11 @@ Public Class ToolbarMemoryTests
 
     <Fact>
     Public Sub ToolbarKeysShowEachFrameOfTheMode()
-        Using driver As FormDriver = LoanTests.StartLoan()
-            LoanTests.Go(driver, "100000", "6", "360", Nothing)
+        Using driver As FormDriver = Loan.Start()
+            Loan.Go(driver, "100000", "6", "360", Nothing)
             driver.Messages.Clear()
             driver.Click("picType", 120, 10)
-            InvestTests.Go(driver, "100", "6", "12", Nothing)
+            Invest.Go(driver, "100", "6", "12", Nothing)
             For Each mode In {New With {.Type = 40, .Frames = {"fraLoanParameters", "fraLoanAmort", "fraChart", "fraGraph"}, .Help = "Visual Loan Analyser"},
                               New With {.Type = 120, .Frames = {"fraInvestParams", "fraInvestAmort", "fraInvestChart", "fraInvestGraph"}, .Help = "Visual Investment Analyser"}}
                 driver.Click("picType", mode.Type, 10)
@@ -64,10 +66,10 @@ Public Class ToolbarMemoryTests
 
     <Fact>
     Public Sub EachGoIsStoredAsAMemoryToShowInEveryView()
-        Using driver As FormDriver = LoanTests.StartLoan()
-            LoanTests.Go(driver, "100000", "6", "360", Nothing)
+        Using driver As FormDriver = Loan.Start()
+            Loan.Go(driver, "100000", "6", "360", Nothing)
             driver.Click("picType", 120, 10)
-            InvestTests.Go(driver, "100", "6", "12", Nothing)
+            Invest.Go(driver, "100", "6", "12", Nothing)
             Assert.Equal({True, True, False}, {"mnuMemory1", "mnuMemory2", "mnuMemory3"}.Select(Function(item) driver.Control(Of MenuItem)(item).Enabled))
 
             Dim memory As Control = driver.Control(Of Control)("fraMemory")
