@@ -76,6 +76,10 @@ Public MustInherit Class AnalyserTests
             Go(driver, "100", "6", "12", Nothing)
             PressNew(driver)
             Assert.Equal(Captions, Shown(driver))
+            ' GO is drawn back, red, at its place on the keypad.
+            Dim keypadPicture As Bitmap = CType(driver.Control(Of PictureBox)(Keypad).Image, Bitmap)
+            Dim goRed As Bitmap = CType(driver.Value("PERSISTENT_BITMAP_GoRed"), Bitmap)
+            Assert.Equal(goRed.GetPixel(5, 9), keypadPicture.GetPixel(KeypadCorner.X + 173, KeypadCorner.Y + 29))
         End Using
     End Sub
 
