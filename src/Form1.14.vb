@@ -394,7 +394,7 @@ Partial Public Class Form1
         Chart2_CLS()
         ' The cleared graph and chart bitmaps are assigned to their picture boxes so the previous
         ' investment's drawing doesn't stay on screen.
-        picGraph.Image = objDisplayBitmap_Graph2Object
+        picInvestGraph.Image = objDisplayBitmap_Graph2Object
         picInvestChart.Image = objDisplayBitmap_Chart2Object
         InvestKeypad_CLS()
         'Dont draw NEW button green / red - makes no sense

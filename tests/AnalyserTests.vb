@@ -43,7 +43,7 @@ Public MustInherit Class AnalyserTests
         Return driver.Control(Of ListView)(Table).Items.Count
     End Function
 
-    Protected Sub PressNew(ByVal driver As FormDriver)
+    Friend Sub PressNew(ByVal driver As FormDriver)
         driver.Click(Keypad, KeypadCorner.X + 140, KeypadCorner.Y + 29)
     End Sub
 

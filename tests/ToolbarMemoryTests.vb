@@ -48,6 +48,7 @@ Public Class ToolbarMemoryTests
             driver.Messages.Clear()
             driver.Click("picType", 120, 10)
             Invest.Go(driver, "100", "6", "12", Nothing)
+            Invest.PressNew(driver)
             For Each mode In {New With {.Type = 40, .Frames = {"fraLoanParameters", "fraLoanAmort", "fraChart", "fraGraph"}, .Help = "Visual Loan Analyser"},
                               New With {.Type = 120, .Frames = {"fraInvestParams", "fraInvestAmort", "fraInvestChart", "fraInvestGraph"}, .Help = "Visual Investment Analyser"}}
                 driver.Click("picType", mode.Type, 10)
@@ -61,6 +62,8 @@ Public Class ToolbarMemoryTests
                 Assert.StartsWith(mode.Help, driver.Control(Of TextBox)("txtHelp").Text)
             Next
             Assert.Empty(driver.Messages)
+            ' The loan's graph still shows the loan's graph, as stored in the first memory.
+            Assert.True(SamePicture(driver.Control(Of PictureBox)("picGraph").Image, CType(driver.Value("objDisplayBitmap_GraphMemoryObject"), Bitmap())(0)))
         End Using
     End Sub
 
