@@ -17,7 +17,7 @@ Public Class FormDriver
     Private Const Any As BindingFlags = BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic
     Public ReadOnly Folder As String
     Public ReadOnly Messages As New List(Of String)
-    Public Form As Form1
+    Public ReadOnly Form As Form1
     Private ReadOnly StartFolder As String = Environment.CurrentDirectory
     Private WithEvents Watcher As New Timer With {.Interval = 50}
 
