@@ -36,6 +36,11 @@ Public Class ToolbarMemoryTests
         Return True
     End Function
 
+    ' The picture that memory slot 0 to 6 keeps of its Params, Chart or Graph view.
+    Private Shared Function Stored(ByVal driver As FormDriver, ByVal view As String, ByVal slot As Integer) As Image
+        Return CType(driver.Value("objDisplayBitmap_" & view & "MemoryObject"), Bitmap())(slot)
+    End Function
+
     ' Whether the picture holds a bar, in the green that the graph fills its payment bars with.
     Private Shared Function HasBars(ByVal picture As Image) As Boolean
         Return Pixels(picture).Contains(Color.FromArgb(0, 215, 0).ToArgb())
@@ -63,7 +68,7 @@ Public Class ToolbarMemoryTests
             Next
             Assert.Empty(driver.Messages)
             ' The loan's graph still shows the loan's graph, as stored in the first memory.
-            Assert.True(SamePicture(driver.Control(Of PictureBox)("picGraph").Image, CType(driver.Value("objDisplayBitmap_GraphMemoryObject"), Bitmap())(0)))
+            Assert.True(SamePicture(driver.Control(Of PictureBox)("picGraph").Image, Stored(driver, "Graph", 0)))
         End Using
     End Sub
 
@@ -92,14 +97,14 @@ Public Class ToolbarMemoryTests
             Dim picture As Image = driver.Control(Of PictureBox)("picMemory").Image
             driver.Click("picToolbar", Chart, 18)
             Assert.False(list.Visible)
-            Assert.True(SamePicture(picture, CType(driver.Value("objDisplayBitmap_ChartMemoryObject"), Bitmap())(1)))
+            Assert.True(SamePicture(picture, Stored(driver, "Chart", 1)))
             driver.Menu("mnuMemory1")
-            Assert.True(SamePicture(picture, CType(driver.Value("objDisplayBitmap_ChartMemoryObject"), Bitmap())(0)))
+            Assert.True(SamePicture(picture, Stored(driver, "Chart", 0)))
             driver.Click("picToolbar", Graph, 18)
-            Assert.True(SamePicture(picture, CType(driver.Value("objDisplayBitmap_GraphMemoryObject"), Bitmap())(0)))
-            Assert.False(SamePicture(picture, CType(driver.Value("objDisplayBitmap_GraphMemoryObject"), Bitmap())(1)))
+            Assert.True(SamePicture(picture, Stored(driver, "Graph", 0)))
+            Assert.False(SamePicture(picture, Stored(driver, "Graph", 1)))
             driver.Click("picToolbar", Params, 18)
-            Assert.True(SamePicture(picture, CType(driver.Value("objDisplayBitmap_ParamsMemoryObject"), Bitmap())(0)))
+            Assert.True(SamePicture(picture, Stored(driver, "Params", 0)))
 
             driver.Click("picToolbar", Help, 18)
             Assert.Equal("Memorized.", driver.Messages.Last().Split(":"c)(0))
