@@ -95,10 +95,10 @@ Partial Public Class Form1
         End Select
 
         IPB(3)
-        ' This rejects a negative amount or rate and any term under one month, including zero. On
-        ' failure the editable flags are cleared, New_Loan resets the form, and no schedule, graph
-        ' or memory is produced.
-        If dblAmount < 0 Or dblRate < 0 Or dblAmount < 0 Or dblTerm < 1 Then
+        ' This rejects a calculation that raised an error, a negative amount, rate or payment and
+        ' any term under one month, including zero. On failure the editable flags are cleared,
+        ' New_Loan resets the form, and no schedule, graph or memory is produced.
+        If Err.Number <> 0 Or dblAmount < 0 Or dblRate < 0 Or dblPayment < 0 Or dblTerm < 1 Then
             CloPB()
             flgLblAmountEnabled = False
             flgLblRateEnabled = False

@@ -55,8 +55,8 @@ Partial Public Class Form1
 
         ' On Error Resume Next stays in force for the rest of this procedure. A failing call such
         ' as Rate that does not converge, or a CDbl on non-numeric text, leaves its target holding
-        ' whatever it held before, and execution carries on. The range check after the calculation
-        ' is the only guard on the results.
+        ' whatever it held before, and execution carries on. The check after the calculation
+        ' rejects the run when any of them raised an error.
         On Error Resume Next 'To catch division by zero.
         Select Case strFind
             Case "Amount"
@@ -120,9 +120,9 @@ Partial Public Class Form1
 
         IPB(3)
 
-        ' Negative results and terms under one month stop the run here. The inputs are then reset
-        ' through New_Invest.
-        If dblAmount < 0 Or dblRate < 0 Or dblAmount < 0 Or dblTerm < 1 Then
+        ' Errors, negative results and terms under one month stop the run here. The inputs are then
+        ' reset through New_Invest.
+        If Err.Number <> 0 Or dblAmount < 0 Or dblRate < 0 Or dblPayment < 0 Or dblTerm < 1 Then
             CloPB()
 
             flgLblInvestAmountEnabled = False
@@ -273,7 +273,7 @@ Partial Public Class Form1
             dblSIPMD = dblSIPMD + dPT 'Total of all interest.
             dblSInterest = dblSInterest + dPT
             sARR(6) = FormatNumber(dblSInterest, 2, True, False, False) 'Total of all interest added together.
-            dblRInterest = dPT - dblRInterest
+            dblRInterest = dblRInterest - dPT
 
             'Calculate value to plot.
             PlV(intPlot, 2) = CStr(dblSInterest)

@@ -340,6 +340,7 @@ Partial Public Class Form1
         ' unfilled.
         STREAM_GENERAL = ASM_GENERAL.GetManifestResourceStream("EasyFinance.pb02.gif")
         objProgressBarBitmap = New Bitmap(New Bitmap(STREAM_GENERAL))
+        STREAM_GENERAL.Close()
         objProgressBar = Graphics.FromImage(objProgressBarBitmap)
         picProgressBar.Image = objProgressBarBitmap
         fraProgressBar.Visible = True
@@ -352,6 +353,7 @@ Partial Public Class Form1
 
     Private Sub CloPB()
         fraProgressBar.Visible = False
+        objProgressBar.Dispose()
         objProgressBarBitmap = Nothing
 
     End Sub

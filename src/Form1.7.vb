@@ -449,7 +449,8 @@ Partial Public Class Form1
 
         ' This spreads the bars over 195 pixels, and iSG centres that span within 220 pixels
         ' starting at x=10. Example: iNOM = 12 gives a gap of about 17.7 and a start of 10 + 12.5.
-        iG = 195 / (iNOM - 1)
+        ' A single bar (iNOM = 1) stands in the middle, at x=120.
+        iG = 195 / Max(iNOM - 1, 1)
         iSG = 10 + ((220 - iG * (iNOM - 1)) / 2)
 
     End Sub

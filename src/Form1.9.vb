@@ -80,7 +80,7 @@ Partial Public Class Form1
         ' to multiply, otherwise we will get a "Value can't
         ' be empty" error message.
 
-		If (txtFinPayment.Text = ".") Then Exit Sub
+		If (txtFinPayment.Text = "." Or txtFinPayment.Text = ",") Then Exit Sub
 		
 		If (RTrim(txtFinPayment.Text) = "") Then Exit Sub
         ' For the times -1 command to work effectively, we will
@@ -215,9 +215,8 @@ Partial Public Class Form1
     End Sub
     Private Sub Calculate_Result()
         Err.Clear()
-        ' Under Resume Next, a failed CDbl or financial call skips its whole assignment.
-        ' strFinCalcBalance then keeps whatever result it held before, and UpdateFinParams still
-        ' runs.
+        ' Under Resume Next, a failed CDbl or financial call skips its whole assignment. The
+        ' balance then goes back to zero and the error is shown, and UpdateFinParams still runs.
         On Error Resume Next
         Select Case intFunctionRef
 
@@ -317,6 +316,10 @@ Partial Public Class Form1
                 End If
 
         End Select
+        If Err.Number <> 0 Then
+            strFinCalcBalance = FormatNumber(0, 6, TriState.True, TriState.False, TriState.False)
+            MsgBox("Calculate_Result:The following Error occured: " & Err.Description & ".")
+        End If
         UpdateFinParams()
     End Sub
     Private Sub picFinCalc_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles picFinCalc.MouseDown

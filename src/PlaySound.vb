@@ -4,6 +4,10 @@ Imports System.IO
 
 Public Class PlaySound
 
+    ' SND_ASYNC plays the sound after PlaySoundW returns, so the sound's bytes stay pinned until
+    ' the next sound takes their place.
+    Private Shared Playing As GCHandle
+
     Public Shared Sub MenuPop()
         Dim SoundStream As System.IO.Stream
         Dim Sound() As Byte
@@ -15,9 +19,13 @@ Public Class PlaySound
         ' ReDim's bound is the last index, so a 1000-byte file gives 1001 elements.
         ReDim Sound(CInt(SoundStream.Length)) ' Ensure Null terminated.
         SoundStream.Read(Sound, 0, CInt(SoundStream.Length))
+        SoundStream.Close()
+        Dim Pinned As GCHandle = GCHandle.Alloc(Sound, GCHandleType.Pinned)
         ' &H5 is SND_MEMORY (&H4) plus SND_ASYNC (&H1), so Sound holds the WAV data itself and
         ' the call returns at once.
         PlaySoundW(Sound, IntPtr.Zero, &H5)
+        If Playing.IsAllocated Then Playing.Free()
+        Playing = Pinned
     End Sub
 
     Public Shared Sub ClickItem()
@@ -29,7 +37,11 @@ Public Class PlaySound
 
         ReDim Sound(CInt(SoundStream.Length)) ' Ensure Null terminated.
         SoundStream.Read(Sound, 0, CInt(SoundStream.Length))
+        SoundStream.Close()
+        Dim Pinned As GCHandle = GCHandle.Alloc(Sound, GCHandleType.Pinned)
         PlaySoundW(Sound, IntPtr.Zero, &H5)
+        If Playing.IsAllocated Then Playing.Free()
+        Playing = Pinned
     End Sub
 
 End Class

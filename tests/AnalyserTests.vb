@@ -18,6 +18,8 @@ Public MustInherit Class AnalyserTests
     Protected MustOverride ReadOnly Property Labels As String()
     Protected MustOverride ReadOnly Property Captions As String
     Protected MustOverride ReadOnly Property Table As String
+    ' Values for the four rows whose unknown can't be worked out.
+    Protected MustOverride ReadOnly Property Unsolvable As String()
 
     Friend Function Start() As FormDriver
         Dim driver As New FormDriver()
@@ -52,6 +54,13 @@ Public MustInherit Class AnalyserTests
         Using driver As FormDriver = Start()
             Go(driver, "100", "6", "0", Nothing)
             Assert.Equal("Invalid data.", driver.Messages.Single().Split(":"c)(0))
+            Assert.Equal(Captions, Shown(driver))
+
+            ' An unknown that can't be worked out doesn't take the last good run's answer.
+            Go(driver, "100", "6", "12", Nothing)
+            PressNew(driver)
+            Go(driver, Unsolvable)
+            Assert.Equal("Invalid data.", driver.Messages(1).Split(":"c)(0))
             Assert.Equal(Captions, Shown(driver))
         End Using
     End Sub

@@ -124,6 +124,27 @@ Public Class FinCalcTests
             Assert.Equal("1.000000", driver.Value("strLblVariable1"))
             Press(driver, PlusMinus)
             Assert.Equal("-1.000000", driver.Value("strLblVariable1"))
+
+            ' Where the decimal point is a comma, a lone point takes no sign and the entry goes on.
+            Dim culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+            Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+            Try
+                driver.Keys("picFinKeypad", 0, 0, "C.")
+                Press(driver, PlusMinus)
+                driver.Keys("picFinKeypad", 0, 0, "5")
+                Assert.Equal("0,500000", driver.Value("strLblVariable1"))
+            Finally
+                Threading.Thread.CurrentThread.CurrentCulture = culture
+            End Try
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AFunctionThatFailsShowsItsErrorAndNoResult()
+        Using driver As FormDriver = StartFinCalc()
+            Assert.Equal("0.019630", Calculate(driver, "RATE", "1=10", "2=-100", "3=900"))
+            Assert.Equal("0.000000", Calculate(driver, "RATE", "2=100"))
+            Assert.Contains("Calculate_Result:", driver.Messages.Single())
         End Using
     End Sub
 

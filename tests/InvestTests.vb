@@ -10,6 +10,7 @@ Public Class InvestTests
     Protected Overrides ReadOnly Property Labels As String() = {"strLblInvestPayment", "strLblInvestRate", "strLblInvestTerm", "strLblInvestAmount"}
     Protected Overrides ReadOnly Property Captions As String = "PAYMENT RATE TERM AMOUNT"
     Protected Overrides ReadOnly Property Table As String = "lstInvestAmort"
+    Protected Overrides ReadOnly Property Unsolvable As String() = {"100", Nothing, "12", "100000000"}
 
     <Fact>
     Public Sub GoWorksOutEachUnknownAndFillsOneTableRowAMonth()

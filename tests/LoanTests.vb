@@ -10,6 +10,7 @@ Public Class LoanTests
     Protected Overrides ReadOnly Property Labels As String() = {"strLblAmount", "strLblRate", "strLblTerm", "strLblPAYMENT"}
     Protected Overrides ReadOnly Property Captions As String = "AMOUNT RATE TERM PAYMENT"
     Protected Overrides ReadOnly Property Table As String = "lstAmort"
+    Protected Overrides ReadOnly Property Unsolvable As String() = {"100000", "6", Nothing, "100"}
 
     <Fact>
     Public Sub GoWorksOutEachUnknownAndFillsOneTableRowAMonth()
@@ -43,6 +44,14 @@ Public Class LoanTests
             Assert.Equal("1000.00 12.00 10 105.58", Shown(driver))
             Assert.Equal(10, TableRows(driver))
             Assert.Equal("Auto adjust.", driver.Messages.Single().Split(":"c)(0))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub OneMonthLoanDrawsItsBar()
+        Using driver As FormDriver = Start()
+            Go(driver, "1000", "12", "1", Nothing)
+            Assert.True(ToolbarMemoryTests.HasBars(driver.Control(Of PictureBox)("picGraph").Image))
         End Using
     End Sub
 

@@ -42,7 +42,7 @@ Public Class ToolbarMemoryTests
     End Function
 
     ' Whether the picture holds a bar, in the green that the graph fills its payment bars with.
-    Private Shared Function HasBars(ByVal picture As Image) As Boolean
+    Friend Shared Function HasBars(ByVal picture As Image) As Boolean
         Return Pixels(picture).Contains(Color.FromArgb(0, 215, 0).ToArgb())
     End Function
 
