@@ -221,17 +221,17 @@ Partial Public Class Form1
         Select Case intFunctionRef
 
             Case Is = 1 ' DDB() - Declining Balance Depreciation function
-                A1 = CDbl(strLblVariable1)
-                A2 = CDbl(strLblVariable2)
-                A3 = CDbl(strLblVariable3)
-                A4 = CDbl(strLblVariable4)
-                A5 = CDbl(strLblVariable5)
+                dblCost = CDbl(strLblVariable1)
+                dblSalvage = CDbl(strLblVariable2)
+                dblLife = CDbl(strLblVariable3)
+                dblPeriod = CDbl(strLblVariable4)
+                dblFactor = CDbl(strLblVariable5)
                 ' A zero factor falls back to 2, which is double-declining balance. For example,
                 ' cost 1000, salvage 100, life 5, period 1 gives 1000 * 2 / 5 = 400.
-                If A5 = 0 Then
-                    dblResult = DDB(A1, A2, A3, A4, 2)
+                If dblFactor = 0 Then
+                    dblResult = DDB(dblCost, dblSalvage, dblLife, dblPeriod, 2)
                 Else
-                    dblResult = DDB(A1, A2, A3, A4, A5)
+                    dblResult = DDB(dblCost, dblSalvage, dblLife, dblPeriod, dblFactor)
                 End If
                 strFinCalcBalance = FormatNumber(dblResult, 6, TriState.True, TriState.False, TriState.False)
             Case Is = 2 ' NPV() - Net Present Value function

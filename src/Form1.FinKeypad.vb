@@ -439,7 +439,7 @@ Private Sub picFinFunctions_MouseDown(ByVal sender As Object, ByVal e As System.
 
    End Sub
 
-   Private Sub FincmdMinus()
+   Private Sub FinCmdMinus()
 
         If txtFinPayment.Text = "0.000000" Or txtFinPayment.Text = "0,000000" Then
             Fin_decimal_point = False

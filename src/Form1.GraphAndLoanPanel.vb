@@ -211,7 +211,7 @@ Partial Public Class Form1
         dDB4MS = ""
         dblProg = 0
         intScaleY = 0
-        STREAM_generaloneyScale = ""
+        strMoneyScale = ""
 
     End Sub
 
@@ -292,39 +292,39 @@ Partial Public Class Form1
     Private Sub Calculate_And_Draw_Scale()
 
         If dBV > 0 Then
-            STREAM_generaloneyScale = "Scale: " & FormatCurrency("1", 0, TriState.True, TriState.True, TriState.False) & "'s"
+            strMoneyScale = "Scale: " & FormatCurrency("1", 0, TriState.True, TriState.True, TriState.False) & "'s"
             iMS = 1
         End If
         If dBV > 10 Then
-            STREAM_generaloneyScale = "Scale: " & FormatCurrency("10", 0, TriState.True, TriState.True, TriState.False) & "'s"
+            strMoneyScale = "Scale: " & FormatCurrency("10", 0, TriState.True, TriState.True, TriState.False) & "'s"
             iMS = 10
         End If
         If dBV > 100 Then
-            STREAM_generaloneyScale = "Scale: " & FormatCurrency("100", 0, TriState.True, TriState.True, TriState.False) & "'s"
+            strMoneyScale = "Scale: " & FormatCurrency("100", 0, TriState.True, TriState.True, TriState.False) & "'s"
             iMS = 100
         End If
         If dBV > 1000 Then
-            STREAM_generaloneyScale = "Scale: " & FormatCurrency("1000", 0, TriState.True, TriState.True, TriState.False) & "'s"
+            strMoneyScale = "Scale: " & FormatCurrency("1000", 0, TriState.True, TriState.True, TriState.False) & "'s"
             iMS = 1000
         End If
         If dBV > 10000 Then
-            STREAM_generaloneyScale = "Scale: " & FormatCurrency("10000", 0, TriState.True, TriState.True, TriState.False) & "'s"
+            strMoneyScale = "Scale: " & FormatCurrency("10000", 0, TriState.True, TriState.True, TriState.False) & "'s"
             iMS = 10000
         End If
         If dBV > 100000 Then
-            STREAM_generaloneyScale = "Scale: " & FormatCurrency("100000", 0, TriState.True, TriState.True, TriState.False) & "'s"
+            strMoneyScale = "Scale: " & FormatCurrency("100000", 0, TriState.True, TriState.True, TriState.False) & "'s"
             iMS = 100000
         End If
         If dBV > 1000000 Then
-            STREAM_generaloneyScale = "Scale: " & FormatCurrency("1000000", 0, TriState.True, TriState.True, TriState.False) & "'s"
+            strMoneyScale = "Scale: " & FormatCurrency("1000000", 0, TriState.True, TriState.True, TriState.False) & "'s"
             iMS = 1000000
         End If
         If dBV > 10000000 Then
-            STREAM_generaloneyScale = "Scale: " & FormatCurrency("10000000", 0, TriState.True, TriState.True, TriState.False) & "'s"
+            strMoneyScale = "Scale: " & FormatCurrency("10000000", 0, TriState.True, TriState.True, TriState.False) & "'s"
             iMS = 10000000
         End If
         If dBV > 100000000 Then
-            STREAM_generaloneyScale = "Scale: " & FormatCurrency("100000000", 0, TriState.True, TriState.True, TriState.False) & "'s"
+            strMoneyScale = "Scale: " & FormatCurrency("100000000", 0, TriState.True, TriState.True, TriState.False) & "'s"
             iMS = 100000000
         End If
 

@@ -15,7 +15,7 @@ Partial Public Class Form1
         lstAmort.Columns.Add("RInterest", 70, HorizontalAlignment.Left)
 
         Dim Month As Object
-        Dim CPmt, IPmt, TotCPmt As Double
+        Dim CPmt, TotIPmt, TotCPmt As Double
         Dim strArray(9) As String
 
         ' GO only runs while Timer1 is enabled, and it disables Timer1 itself further down, so
@@ -238,7 +238,7 @@ Partial Public Class Form1
             dPT = dblPayment - CPmt
             PlV(intPlot, 2) = CStr(dPT)
             strArray(3) = FormatNumber(dPT, 2, TriState.True, TriState.False, TriState.False)
-            IPmt = IPmt + dPT
+            TotIPmt = TotIPmt + dPT
             dblSInterest = dblSInterest + dPT
             strArray(6) = FormatNumber(dblSInterest, 2, TriState.True, TriState.False, TriState.False)
             dblRInterest = dblRInterest - dPT
@@ -277,11 +277,11 @@ Partial Public Class Form1
         picGraph.Image = objDisplayBitmap_Graph1Object
         IPB(11)
 
-        ' TotCPmt is the sum of every month's capital, and IPmt is the sum of every month's
+        ' TotCPmt is the sum of every month's capital, and TotIPmt is the sum of every month's
         ' interest.
         PiePV(0, 1) = CStr(TotCPmt)
-        PiePV(1, 1) = CStr(IPmt)
-        dblOTotal = IPmt + TotCPmt
+        PiePV(1, 1) = CStr(TotIPmt)
+        dblOTotal = TotIPmt + TotCPmt
         ' Shares are truncated to two decimals. For example, 100,000 of 215,838 gives 46.33 and
         ' the interest gives 53.66, so the two can sum to slightly under 100.
         PiePV(0, 2) = CStr(Int(CDbl(PiePV(0, 1)) * 10000 / dblOTotal) / 100)

@@ -127,11 +127,11 @@ Partial Public Class Form1
         enumTab_Graph
     End Enum
     Dim InvFlgEqualsWasLastButtonPressed As Boolean
-    Dim A1 As Double
-    Dim A2 As Double
-    Dim A3 As Double
-    Dim A4 As Double
-    Dim A5 As Double
+    Dim dblCost As Double
+    Dim dblSalvage As Double
+    Dim dblLife As Double
+    Dim dblPeriod As Double
+    Dim dblFactor As Double
     Dim InvflgPrintable As Boolean
     Dim flgInvestNewGreen As Boolean
     Dim intEasyFinanceFunctionSelected As Integer
@@ -214,7 +214,7 @@ Partial Public Class Form1
     Dim dDB4MS As String
     Dim dblProg As Double
     Dim intScaleY As Integer
-    Dim STREAM_generaloneyScale As String
+    Dim strMoneyScale As String
     Dim dblRCapital As Double
     Dim dblRInterest As Double
     Dim iY0I As Integer
