@@ -530,7 +530,7 @@ Partial Public Class Form1
         Fn_Variable_2_Pointer = 0
 
         For intCount = 0 To 150
-            Fn_Variable_2_Values(intCount) = "0"
+            Fn_Variable_2_Values(intCount) = 0
         Next intCount
 
         lblV2.Text = "(" & Fn_Variable_2_Pointer & ")"
@@ -553,7 +553,7 @@ Partial Public Class Form1
         Fn_Variable_9_Pointer = 0
 
         For intCount = 0 To 50
-            Fn_Variable_9_Values(intCount) = "0"
+            Fn_Variable_9_Values(intCount) = 0
         Next intCount
 
         lblV2.Text = "(" & Fn_Variable_9_Pointer & ")"

@@ -334,23 +334,23 @@ Private Sub picFinFunctions_MouseDown(ByVal sender As Object, ByVal e As System.
          Select Case Fin_stroperator
             Case "+"
                ' The right operand is always read from txtFinPayment2, not from txtFinPayment.
-               Fin_strThisValue = CStr(txtFinPayment2.Text)
+               Fin_strThisValue = txtFinPayment2.Text
                ' Results are kept as strings through CStr and read back with CDbl. Both use the
                ' current culture, so the decimal separator stays consistent between steps.
                Fin_strLastValue = CStr(CDbl(Fin_strThisValue) + CDbl(Fin_strLastValue))
                Fin_strThisValue = "0.000000"
             Case "-"
-               Fin_strThisValue = CStr(txtFinPayment2.Text)
+               Fin_strThisValue = txtFinPayment2.Text
                Fin_strLastValue = CStr(CDbl(Fin_strLastValue) - CDbl(Fin_strThisValue))
                Fin_strThisValue = "0.000000"
             Case "*"
-               Fin_strThisValue = CStr(txtFinPayment2.Text)
+               Fin_strThisValue = txtFinPayment2.Text
                ' Operands are swapped for + and * compared with - and /. Only - and / keep
                ' Fin_strLastValue on the left, which matters because they are not commutative.
                Fin_strLastValue = CStr(CDbl(Fin_strThisValue) * CDbl(Fin_strLastValue))
                Fin_strThisValue = "0.000000"
             Case "/"
-               Fin_strThisValue = CStr(txtFinPayment2.Text)
+               Fin_strThisValue = txtFinPayment2.Text
                ' Both sides are Double, so a zero entry gives Infinity or NaN here rather than an
                ' exception. CDbl on text that is not a number does throw.
                Fin_strLastValue = CStr(CDbl(Fin_strLastValue) / CDbl(Fin_strThisValue))
@@ -360,7 +360,7 @@ Private Sub picFinFunctions_MouseDown(ByVal sender As Object, ByVal e As System.
          Else
 
             ' With no pending operator, the entry simply becomes the left operand of the chain.
-            Fin_strThisValue = CStr(txtFinPayment2.Text)
+            Fin_strThisValue = txtFinPayment2.Text
             Fin_strLastValue = CStr(CDbl(Fin_strThisValue))
 
         End If
@@ -390,26 +390,26 @@ Private Sub picFinFunctions_MouseDown(ByVal sender As Object, ByVal e As System.
 
          Select Case Fin_stroperator
             Case "+"
-               Fin_strThisValue = CStr(txtFinPayment2.Text)
+               Fin_strThisValue = txtFinPayment2.Text
                Fin_strLastValue = CStr(CDbl(Fin_strThisValue) + CDbl(Fin_strLastValue))
                Fin_strThisValue = Fin_strLastValue
                ' The result goes to both boxes, so the display and the stored operand agree.
                txtFinPayment.Text = Fin_strLastValue
                txtFinPayment2.Text = Fin_strLastValue
             Case "-"
-               Fin_strThisValue = CStr(txtFinPayment2.Text)
+               Fin_strThisValue = txtFinPayment2.Text
                Fin_strLastValue = CStr(CDbl(Fin_strLastValue) - CDbl(Fin_strThisValue))
                Fin_strThisValue = Fin_strLastValue
                txtFinPayment.Text = Fin_strLastValue
                txtFinPayment2.Text = Fin_strLastValue
             Case "*"
-               Fin_strThisValue = CStr(txtFinPayment2.Text)
+               Fin_strThisValue = txtFinPayment2.Text
                Fin_strLastValue = CStr(CDbl(Fin_strThisValue) * CDbl(Fin_strLastValue))
                Fin_strThisValue = Fin_strLastValue
                txtFinPayment.Text = Fin_strLastValue
                txtFinPayment2.Text = Fin_strLastValue
             Case "/"
-               Fin_strThisValue = CStr(txtFinPayment2.Text)
+               Fin_strThisValue = txtFinPayment2.Text
                Fin_strLastValue = CStr(CDbl(Fin_strLastValue) / CDbl(Fin_strThisValue))
                Fin_strThisValue = Fin_strLastValue
                txtFinPayment.Text = Fin_strLastValue
@@ -428,7 +428,7 @@ Private Sub picFinFunctions_MouseDown(ByVal sender As Object, ByVal e As System.
 
         ' An entry cleared by the placeholder check above, with nothing computed, is shown as "0"
         ' rather than left blank.
-        If RTrim(CStr(txtFinPayment.Text)) = "" Then
+        If RTrim(txtFinPayment.Text) = "" Then
             txtFinPayment.Text = "0"
         End If
 
@@ -450,19 +450,19 @@ Private Sub picFinFunctions_MouseDown(ByVal sender As Object, ByVal e As System.
 
          Select Case Fin_stroperator
             Case "+"
-               Fin_strThisValue = CStr(txtFinPayment2.Text)
+               Fin_strThisValue = txtFinPayment2.Text
                Fin_strLastValue = CStr(CDbl(Fin_strThisValue) + CDbl(Fin_strLastValue))
                Fin_strThisValue = "0.000000"
             Case "-"
-               Fin_strThisValue = CStr(txtFinPayment2.Text)
+               Fin_strThisValue = txtFinPayment2.Text
                Fin_strLastValue = CStr(CDbl(Fin_strLastValue) - CDbl(Fin_strThisValue))
                Fin_strThisValue = "0.000000"
             Case "*"
-               Fin_strThisValue = CStr(txtFinPayment2.Text)
+               Fin_strThisValue = txtFinPayment2.Text
                Fin_strLastValue = CStr(CDbl(Fin_strThisValue) * CDbl(Fin_strLastValue))
                Fin_strThisValue = "0.000000"
             Case "/"
-               Fin_strThisValue = CStr(txtFinPayment2.Text)
+               Fin_strThisValue = txtFinPayment2.Text
                Fin_strLastValue = CStr(CDbl(Fin_strLastValue) / CDbl(Fin_strThisValue))
                Fin_strThisValue = "0.000000"
          End Select
@@ -470,7 +470,7 @@ Private Sub picFinFunctions_MouseDown(ByVal sender As Object, ByVal e As System.
       Else
 
 
-         Fin_strThisValue = CStr(txtFinPayment2.Text)
+         Fin_strThisValue = txtFinPayment2.Text
          Fin_strLastValue = CStr(CDbl(Fin_strThisValue))
 
         End If
@@ -495,19 +495,19 @@ Private Sub picFinFunctions_MouseDown(ByVal sender As Object, ByVal e As System.
 
          Select Case Fin_stroperator
             Case "+"
-               Fin_strThisValue = CStr(txtFinPayment2.Text)
+               Fin_strThisValue = txtFinPayment2.Text
                Fin_strLastValue = CStr(CDbl(Fin_strThisValue) + CDbl(Fin_strLastValue))
                Fin_strThisValue = "0.000000"
             Case "-"
-               Fin_strThisValue = CStr(txtFinPayment2.Text)
+               Fin_strThisValue = txtFinPayment2.Text
                Fin_strLastValue = CStr(CDbl(Fin_strLastValue) - CDbl(Fin_strThisValue))
                Fin_strThisValue = "0.000000"
             Case "*"
-               Fin_strThisValue = CStr(txtFinPayment2.Text)
+               Fin_strThisValue = txtFinPayment2.Text
                Fin_strLastValue = CStr(CDbl(Fin_strThisValue) * CDbl(Fin_strLastValue))
                Fin_strThisValue = "0.000000"
             Case "/"
-               Fin_strThisValue = CStr(txtFinPayment2.Text)
+               Fin_strThisValue = txtFinPayment2.Text
                Fin_strLastValue = CStr(CDbl(Fin_strLastValue) / CDbl(Fin_strThisValue))
                Fin_strThisValue = "0.000000"
          End Select
@@ -515,7 +515,7 @@ Private Sub picFinFunctions_MouseDown(ByVal sender As Object, ByVal e As System.
       Else
 
 
-         Fin_strThisValue = CStr(txtFinPayment2.Text)
+         Fin_strThisValue = txtFinPayment2.Text
          Fin_strLastValue = CStr(CDbl(Fin_strThisValue))
 
         End If
@@ -539,19 +539,19 @@ Private Sub picFinFunctions_MouseDown(ByVal sender As Object, ByVal e As System.
 
          Select Case Fin_stroperator
             Case "+"
-               Fin_strThisValue = CStr(txtFinPayment2.Text)
+               Fin_strThisValue = txtFinPayment2.Text
                Fin_strLastValue = CStr(CDbl(Fin_strThisValue) + CDbl(Fin_strLastValue))
                Fin_strThisValue = "0.000000"
             Case "-"
-               Fin_strThisValue = CStr(txtFinPayment2.Text)
+               Fin_strThisValue = txtFinPayment2.Text
                Fin_strLastValue = CStr(CDbl(Fin_strLastValue) - CDbl(Fin_strThisValue))
                Fin_strThisValue = "0.000000"
          Case "*"
-            Fin_strThisValue = CStr(txtFinPayment2.Text)
+            Fin_strThisValue = txtFinPayment2.Text
             Fin_strLastValue = CStr(CDbl(Fin_strThisValue) * CDbl(Fin_strLastValue))
             Fin_strThisValue = "0.000000"
          Case "/"
-            Fin_strThisValue = CStr(txtFinPayment2.Text)
+            Fin_strThisValue = txtFinPayment2.Text
             Fin_strLastValue = CStr(CDbl(Fin_strLastValue) / CDbl(Fin_strThisValue))
                Fin_strThisValue = "0.000000"
          End Select
@@ -559,7 +559,7 @@ Private Sub picFinFunctions_MouseDown(ByVal sender As Object, ByVal e As System.
       Else
 
 
-         Fin_strThisValue = CStr(txtFinPayment2.Text)
+         Fin_strThisValue = txtFinPayment2.Text
          Fin_strLastValue = CStr(CDbl(Fin_strThisValue))
 
       End If

@@ -226,11 +226,11 @@ Partial Public Class Form1
         End If
 
         If dMinV2P <= 0 And dMaxV2P > 0 Then
-            dblYRange = CType(dMaxV2P, Double) - CType(dMinV2P, Double)
+            dblYRange = dMaxV2P - dMinV2P
             ' This puts the zero line at the point that splits the range. Example: min -50 and max
             ' 150 give a range of 200, iY0I = 20 + (132 - 33) = 119, and dVM = 0.66 pixels per
             ' unit.
-            iY0I = 20 + (132 - (132 * (-CType(dMinV2P, Double) / dblYRange)))
+            iY0I = 20 + (132 - (132 * (-dMinV2P / dblYRange)))
             dVM = 132 / dblYRange
             ' dBV is the larger magnitude of the two extremes, and it chooses the scale unit.
             If -dMinV2P > dMaxV2P Then
@@ -239,7 +239,7 @@ Partial Public Class Form1
                 dBV = dMaxV2P
             End If
         ElseIf dMinV2P >= 0 And dMaxV2P > 0 Then
-            dblYRange = CType(dMaxV2P, Double)
+            dblYRange = dMaxV2P
             iY0I = 152
             dVM = 132 / dMaxV2P
             If dMinV2P > dMaxV2P Then
@@ -248,7 +248,7 @@ Partial Public Class Form1
                 dBV = dMaxV2P
             End If
         ElseIf dMinV2P < 0 And dMaxV2P <= 0 Then
-            dblYRange = CType(dMinV2P, Double)
+            dblYRange = dMinV2P
             iY0I = 20
             dVM = 132 / -dMinV2P
             If dMinV2P < dMaxV2P Then

@@ -8,7 +8,7 @@ Partial Public Class Form1
 
     Private Sub InvestGO()
 
-        Dim intCount As Object
+        Dim intCount As Integer
         Dim dblINTMD As Double
         Dim dblSIPMD As Double
         Dim dblINCMD As Double

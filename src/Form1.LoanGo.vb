@@ -14,7 +14,7 @@ Partial Public Class Form1
         lstAmort.Columns.Add("RCapital", 70, HorizontalAlignment.Left)
         lstAmort.Columns.Add("RInterest", 70, HorizontalAlignment.Left)
 
-        Dim Month As Object
+        Dim Month As Integer
         Dim CPmt, TotIPmt, TotCPmt As Double
         Dim strArray(9) As String
 

@@ -295,18 +295,18 @@ Partial Public Class Form1
         ' The stored background is redrawn first so earlier label text is covered before the new
         ' text is drawn.
         Call LoanParams_CLS()
-        GeneralStringWidth = CType(objDisplay_LoanParamsObject.MeasureString(Me.strLblAmount, Me.GeneralFontBold8), SizeF)
+        GeneralStringWidth = objDisplay_LoanParamsObject.MeasureString(strLblAmount, GeneralFontBold8)
         ' Each label is centred in an 85-pixel column starting at x 128. A label 45 pixels wide is
         ' drawn at x 148. Rows are 29 pixels apart.
         objDisplay_LoanParamsObject.DrawString(strLblAmount, GeneralFontBold8, BlackBrush, 128 + (85 - GeneralStringWidth.Width) / 2, 29)
 
-        GeneralStringWidth = CType(objDisplay_LoanParamsObject.MeasureString(strLblRate, GeneralFontBold8), System.Drawing.SizeF)
+        GeneralStringWidth = objDisplay_LoanParamsObject.MeasureString(strLblRate, GeneralFontBold8)
         objDisplay_LoanParamsObject.DrawString(strLblRate, GeneralFontBold8, BlackBrush, 128 + (85 - GeneralStringWidth.Width) / 2, 58)
 
-        GeneralStringWidth = CType(objDisplay_LoanParamsObject.MeasureString(strLblTerm, GeneralFontBold8), System.Drawing.SizeF)
+        GeneralStringWidth = objDisplay_LoanParamsObject.MeasureString(strLblTerm, GeneralFontBold8)
         objDisplay_LoanParamsObject.DrawString(strLblTerm, GeneralFontBold8, BlackBrush, 128 + (85 - GeneralStringWidth.Width) / 2, 87)
 
-        GeneralStringWidth = CType(objDisplay_LoanParamsObject.MeasureString(strLblPAYMENT, GeneralFontBold8), System.Drawing.SizeF)
+        GeneralStringWidth = objDisplay_LoanParamsObject.MeasureString(strLblPAYMENT, GeneralFontBold8)
         objDisplay_LoanParamsObject.DrawString(strLblPAYMENT, GeneralFontBold8, BlackBrush, 128 + (85 - GeneralStringWidth.Width) / 2, 116)
 
         Call Display_LoanParams()
