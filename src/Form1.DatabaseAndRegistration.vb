@@ -114,10 +114,6 @@ Partial Public Class Form1
         Dim cmd As SqlCeCommand
         cmd = New SqlCeCommand
         Try
-        Catch sqlDBE As SqlCeException
-        Catch Ex As Exception
-        End Try
-        Try
             cmd.CommandText = strSQL
             cmd.Connection = cn
             cmd.CommandType = CommandType.Text

@@ -127,12 +127,6 @@ Partial Public Class Form1
             ' parentheses, and no digit grouping. For example, "1234.5" becomes "1234.500000" and
             ' "-.5" becomes "-0.500000".
             txtFinPayment2.Text = FormatNumber(txtFinPayment.Text, 6, TriState.True, TriState.False, TriState.False)
-
-            ' Below is only from the conversion calculator (not applicable)
-
-            If txtFinPayment.Text < 0 Then
-
-            End If
         Else
             ' Empty input, or a lone point, shows as zero with six decimals rather than being left
             ' blank.

@@ -603,7 +603,7 @@ Partial Public Class Form1
             ' The exception is shown and then swallowed, so Set_Up always returns normally. A
             ' caller cannot tell from the return that the screen was only partly set up. The
             ' "Set_Up:" prefix marks which routine raised the message.
-            MsgBox("Set_Up:" & "The following Error occured: " & ex.Message & ".")
+            MsgBox("Set_Up:The following Error occured: " & ex.Message & ".")
 
         End Try
 

@@ -13,10 +13,6 @@ Partial Public Class Form1
 	Inherits System.Windows.Forms.Form
 
     Private Sub Draw_Pie_NothingToDisplay2()
-        Dim dCS As Double
-
-        dCS = 100
-
         ' The first "previous" point is the centre, so the step at 0 degrees fills an empty
         ' triangle.
         PreviousChartX2 = iPCX
@@ -74,7 +70,7 @@ Partial Public Class Form1
         Next dblTemp
 
         ' 100 percent at 3.6 degrees per percent advances the start angle by a full 360 degrees.
-        dPSF = dPSF + dCS * 3.6
+        dPSF = dPSF + 100 * 3.6
 
     End Sub
 
@@ -149,7 +145,7 @@ Partial Public Class Form1
             ' When income and the other value have the same sign, the bar with the larger
             ' magnitude is drawn first so the smaller one is painted over it and stays visible.
             ' Otherwise the other bar is drawn first and income is drawn over it.
-            If (CType(PlV(iBC, 1), Double) > 0 And CType(PlV(iBC, 2), Double) > 0) Or (CType(PlV(iBC, 1), Double) < 0 And CType(PlV(iBC, 2), Double) < 0) And True Then
+            If (CType(PlV(iBC, 1), Double) > 0 And CType(PlV(iBC, 2), Double) > 0) Or (CType(PlV(iBC, 1), Double) < 0 And CType(PlV(iBC, 2), Double) < 0) Then
                 ' This comparison uses both values converted to Integer, so magnitudes that differ
                 ' only in their fractions can compare equal. Equal magnitudes take the Else
                 ' branch.
@@ -328,9 +324,8 @@ Partial Public Class Form1
             iMS = 100000000
         End If
 
-        ' With no vertical scale there is nothing to space gridlines by.
-        If dVM = 0 Then
-        Else
+        ' Gridlines are drawn only where there is a vertical scale to space them by.
+        If dVM <> 0 Then
             iSC = -10
             Do
                 If iSC <> 0 Then

@@ -101,7 +101,6 @@ Partial Public Class Form1
                     flgAdjusted = True
                 End If
 
-                strLblInvestTerm = CStr(dblTerm)
                 strLblInvestTerm = FormatNumber(dblTerm, 0, True, False, False)
 
             Case "Pmt"
@@ -564,7 +563,6 @@ Partial Public Class Form1
                 Me.mnuMemory6.Enabled = True
                 Me.mnuMemory7.Enabled = True
                 Me.mnuClear.Enabled = True
-            Case 8
         End Select
     End Sub
 

@@ -359,9 +359,6 @@ Partial Public Class Form1
             ' The number gets two decimals, a leading zero, a minus sign rather than parentheses,
             ' and no digit grouping, so "1234.5" shows as "1234.50".
             txtInvPayment2.Text = FormatNumber(txtInvPayment.Text, 2, TriState.True, TriState.False, TriState.False)
-
-            If CDbl(txtInvPayment.Text) < 0 Then
-            End If
         Else
             txtInvPayment2.Text = FormatNumber("0", 2, TriState.True, TriState.False, TriState.False)
         End If
@@ -589,7 +586,6 @@ Partial Public Class Form1
         'equals will hidden behind the go text on the display
         If (e.X >= 105 And e.X <= 123) And (e.Y >= 20 And e.Y <= 38) Then
             'symbol equals
-            PlaySound.ClickItem()
             PlaySound.ClickItem()
             Invest_Is_Keypad_Allowed()
 

@@ -316,7 +316,7 @@ Partial Public Class Form1
         Display_Main()
         CloPB()
         ' This notice appears only when the term was cut to whole months above.
-        If flgAdjusted = True Then MsgBox("The Term calculated was not a whole number but has now been" & " adjusted with the effect that the payment will have changed sligh" & "tly.", 64, "Auto adjust.")
+        If flgAdjusted = True Then MsgBox("The Term calculated was not a whole number but has now been adjusted with the effect that the payment will have changed slightly.", 64, "Auto adjust.")
         timNewButton.Enabled = True
         ' The memory count advances only after the lists for the current slot have been filled.
         IncreaseNoOfMemories("Loan")

@@ -411,7 +411,7 @@ Partial Public Class Form1
         iPRP = 1
 
         If PiePV(0, 2) > 0 Then
-            If intEasyFinanceFunctionSelected = 1 Then Call Get_Pie_Slice_Color(4) Else Call Get_Pie_Slice_Color(4)
+            Call Get_Pie_Slice_Color(4)
             VariableBrush.Color = colM
             Call Draw_Sub_PercentageExpense2(PiePV(0, 0), 0, 0)
             Call Draw_Pie_Slice2(PiePV(0, 2))

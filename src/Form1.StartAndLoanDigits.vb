@@ -273,8 +273,6 @@ Partial Public Class Form1
         ' An empty entry, or a lone ".", shows as zero rather than being formatted.
         If RTrim(txtPayment.Text) <> "" And RTrim(txtPayment.Text) <> "." Then
             txtPayment2.Text = FormatNumber(txtPayment.Text, 2, True, False, False)
-            If CDbl(txtPayment.Text) < 0 Then
-            End If
         Else
             txtPayment2.Text = FormatNumber("0", 2, True, False, False)
         End If
