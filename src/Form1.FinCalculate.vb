@@ -355,27 +355,27 @@ Partial Public Class Form1
             If (RTrim(strLblVariable1Desc) <> "") Then
                 ' Variable_Help is read from index 1 to 5 to match the rows, so index 0 is never
                 ' shown.
-                MsgBox(Variable_Help(1), 64, "Variable Help.")
+                MsgBox(Variable_Help(1), MsgBoxStyle.Information, "Variable Help.")
             End If
         End If
         If e.X >= 217 And e.X <= 228 And e.Y >= 36 And e.Y <= 47 Then
             If RTrim(strLblVariable2Desc) <> "" Then
-                MsgBox(Variable_Help(2), 64, "Variable Help.")
+                MsgBox(Variable_Help(2), MsgBoxStyle.Information, "Variable Help.")
             End If
         End If
         If e.X >= 217 And e.X <= 228 And e.Y >= 54 And e.Y <= 65 Then
             If RTrim(strLblVariable3Desc) <> "" Then
-                MsgBox(Variable_Help(3), 64, "Variable Help.")
+                MsgBox(Variable_Help(3), MsgBoxStyle.Information, "Variable Help.")
             End If
         End If
         If e.X >= 217 And e.X <= 228 And e.Y >= 72 And e.Y <= 83 Then
             If RTrim(strLblVariable4Desc) <> "" Then
-                MsgBox(Variable_Help(4), 64, "Variable Help.")
+                MsgBox(Variable_Help(4), MsgBoxStyle.Information, "Variable Help.")
             End If
         End If
         If e.X >= 217 And e.X <= 228 And e.Y >= 90 And e.Y <= 101 Then
             If RTrim(strLblVariable5Desc) <> "" Then
-                MsgBox(Variable_Help(5), 64, "Variable Help.")
+                MsgBox(Variable_Help(5), MsgBoxStyle.Information, "Variable Help.")
             End If
         End If
     End Sub

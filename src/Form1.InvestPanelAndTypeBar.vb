@@ -470,39 +470,39 @@ Partial Public Class Form1
             Display_Loan_Frames()
             fraInvestKeypad.Visible = False
             'Setup HELP for EasyLoan here
-            strHelp = ("Visual Loan Analyser")
+            strHelp = "Visual Loan Analyser"
             ' Lines are joined with CR LF, the line break a multiline TextBox shows.
-            strHelp = strHelp + Chr(13) + Chr(10) + ("=============")
-            strHelp = strHelp + Chr(13) + Chr(10) + ("")
-            strHelp = strHelp + Chr(13) + Chr(10) + ("Select any three values then")
-            strHelp = strHelp + Chr(13) + Chr(10) + ("click GO to calculate the")
-            strHelp = strHelp + Chr(13) + Chr(10) + ("missing value.")
-            strHelp = strHelp + Chr(13) + Chr(10) + ("")
-            strHelp = strHelp + Chr(13) + Chr(10) + ("Chart")
-            strHelp = strHelp + Chr(13) + Chr(10) + ("====")
-            strHelp = strHelp + Chr(13) + Chr(10) + ("This shows how much of the total")
-            strHelp = strHelp + Chr(13) + Chr(10) + ("to be repaid is capital and how")
-            strHelp = strHelp + Chr(13) + Chr(10) + ("much is interest.")
-            strHelp = strHelp + Chr(13) + Chr(10) + ("")
-            strHelp = strHelp + Chr(13) + Chr(10) + ("Graph")
-            strHelp = strHelp + Chr(13) + Chr(10) + ("====")
-            strHelp = strHelp + Chr(13) + Chr(10) + ("The graph shows how much of the")
-            strHelp = strHelp + Chr(13) + Chr(10) + ("monthly monthly payment is")
-            strHelp = strHelp + Chr(13) + Chr(10) + ("interest and how much is")
-            strHelp = strHelp + Chr(13) + Chr(10) + ("capital.")
-            strHelp = strHelp + Chr(13) + Chr(10) + ("")
-            strHelp = strHelp + Chr(13) + Chr(10) + ("Toolbar")
-            strHelp = strHelp + Chr(13) + Chr(10) + ("=====")
-            strHelp = strHelp + Chr(13) + Chr(10) + ("Each time you calculate a loan")
-            strHelp = strHelp + Chr(13) + Chr(10) + ("or an investment a record is")
-            strHelp = strHelp + Chr(13) + Chr(10) + ("kept (up to 7 of them). This")
-            strHelp = strHelp + Chr(13) + Chr(10) + ("enables you to compare")
-            strHelp = strHelp + Chr(13) + Chr(10) + ("different results at the")
-            strHelp = strHelp + Chr(13) + Chr(10) + ("click of a button. Click the")
-            strHelp = strHelp + Chr(13) + Chr(10) + ("* to go back to the current")
-            strHelp = strHelp + Chr(13) + Chr(10) + ("calculation. Click the C ")
-            strHelp = strHelp + Chr(13) + Chr(10) + ("button to clear the memorised")
-            strHelp = strHelp + Chr(13) + Chr(10) + ("results.")
+            strHelp = strHelp + vbCrLf + "============="
+            strHelp = strHelp + vbCrLf + ""
+            strHelp = strHelp + vbCrLf + "Select any three values then"
+            strHelp = strHelp + vbCrLf + "click GO to calculate the"
+            strHelp = strHelp + vbCrLf + "missing value."
+            strHelp = strHelp + vbCrLf + ""
+            strHelp = strHelp + vbCrLf + "Chart"
+            strHelp = strHelp + vbCrLf + "===="
+            strHelp = strHelp + vbCrLf + "This shows how much of the total"
+            strHelp = strHelp + vbCrLf + "to be repaid is capital and how"
+            strHelp = strHelp + vbCrLf + "much is interest."
+            strHelp = strHelp + vbCrLf + ""
+            strHelp = strHelp + vbCrLf + "Graph"
+            strHelp = strHelp + vbCrLf + "===="
+            strHelp = strHelp + vbCrLf + "The graph shows how much of the"
+            strHelp = strHelp + vbCrLf + "monthly monthly payment is"
+            strHelp = strHelp + vbCrLf + "interest and how much is"
+            strHelp = strHelp + vbCrLf + "capital."
+            strHelp = strHelp + vbCrLf + ""
+            strHelp = strHelp + vbCrLf + "Toolbar"
+            strHelp = strHelp + vbCrLf + "====="
+            strHelp = strHelp + vbCrLf + "Each time you calculate a loan"
+            strHelp = strHelp + vbCrLf + "or an investment a record is"
+            strHelp = strHelp + vbCrLf + "kept (up to 7 of them). This"
+            strHelp = strHelp + vbCrLf + "enables you to compare"
+            strHelp = strHelp + vbCrLf + "different results at the"
+            strHelp = strHelp + vbCrLf + "click of a button. Click the"
+            strHelp = strHelp + vbCrLf + "* to go back to the current"
+            strHelp = strHelp + vbCrLf + "calculation. Click the C "
+            strHelp = strHelp + vbCrLf + "button to clear the memorised"
+            strHelp = strHelp + vbCrLf + "results."
             txtHelp.Text = strHelp
         End If
 
@@ -529,39 +529,39 @@ Partial Public Class Form1
             Display_Invest_Frames()
             fraInvestKeypad.Visible = True
             'Setup HELP for EasyInvest here
-            strHelp = ("Visual Investment Analyser")
-            strHelp = strHelp + Chr(13) + Chr(10) + ("================")
-            strHelp = strHelp + Chr(13) + Chr(10) + ("")
-            strHelp = strHelp + Chr(13) + Chr(10) + ("Select any three values then")
-            strHelp = strHelp + Chr(13) + Chr(10) + ("click GO to calculate the")
-            strHelp = strHelp + Chr(13) + Chr(10) + ("missing value.")
-            strHelp = strHelp + Chr(13) + Chr(10) + ("")
-            strHelp = strHelp + Chr(13) + Chr(10) + ("Chart")
-            strHelp = strHelp + Chr(13) + Chr(10) + ("====")
-            strHelp = strHelp + Chr(13) + Chr(10) + ("Here the chart shows what proportion")
-            strHelp = strHelp + Chr(13) + Chr(10) + ("of the reulting investment is the")
-            strHelp = strHelp + Chr(13) + Chr(10) + ("original capital and what proportion")
-            strHelp = strHelp + Chr(13) + Chr(10) + ("is the interest earned on the capital.")
-            strHelp = strHelp + Chr(13) + Chr(10) + ("")
-            strHelp = strHelp + Chr(13) + Chr(10) + ("Graph")
-            strHelp = strHelp + Chr(13) + Chr(10) + ("====")
-            strHelp = strHelp + Chr(13) + Chr(10) + ("The graph shows the static monthly")
-            strHelp = strHelp + Chr(13) + Chr(10) + ("investment contribution and the")
-            strHelp = strHelp + Chr(13) + Chr(10) + ("sum of interest.")
-            strHelp = strHelp + Chr(13) + Chr(10) + ("")
-            strHelp = strHelp + Chr(13) + Chr(10) + ("Toolbar")
-            strHelp = strHelp + Chr(13) + Chr(10) + ("=====")
-            strHelp = strHelp + Chr(13) + Chr(10) + ("Each time you calculate a loan")
-            strHelp = strHelp + Chr(13) + Chr(10) + ("or an investment a record is")
-            strHelp = strHelp + Chr(13) + Chr(10) + ("kept (up to 7 of them). This")
-            strHelp = strHelp + Chr(13) + Chr(10) + ("enables you to compare")
-            strHelp = strHelp + Chr(13) + Chr(10) + ("different results at the")
-            strHelp = strHelp + Chr(13) + Chr(10) + ("click of a button. Click the")
-            strHelp = strHelp + Chr(13) + Chr(10) + ("* to go back to the current")
-            strHelp = strHelp + Chr(13) + Chr(10) + ("calculation. Click the C ")
-            strHelp = strHelp + Chr(13) + Chr(10) + ("button to clear the memorised")
-            strHelp = strHelp + Chr(13) + Chr(10) + ("results.")
-            strHelp = strHelp + Chr(13) + Chr(10) + ("")
+            strHelp = "Visual Investment Analyser"
+            strHelp = strHelp + vbCrLf + "================"
+            strHelp = strHelp + vbCrLf + ""
+            strHelp = strHelp + vbCrLf + "Select any three values then"
+            strHelp = strHelp + vbCrLf + "click GO to calculate the"
+            strHelp = strHelp + vbCrLf + "missing value."
+            strHelp = strHelp + vbCrLf + ""
+            strHelp = strHelp + vbCrLf + "Chart"
+            strHelp = strHelp + vbCrLf + "===="
+            strHelp = strHelp + vbCrLf + "Here the chart shows what proportion"
+            strHelp = strHelp + vbCrLf + "of the reulting investment is the"
+            strHelp = strHelp + vbCrLf + "original capital and what proportion"
+            strHelp = strHelp + vbCrLf + "is the interest earned on the capital."
+            strHelp = strHelp + vbCrLf + ""
+            strHelp = strHelp + vbCrLf + "Graph"
+            strHelp = strHelp + vbCrLf + "===="
+            strHelp = strHelp + vbCrLf + "The graph shows the static monthly"
+            strHelp = strHelp + vbCrLf + "investment contribution and the"
+            strHelp = strHelp + vbCrLf + "sum of interest."
+            strHelp = strHelp + vbCrLf + ""
+            strHelp = strHelp + vbCrLf + "Toolbar"
+            strHelp = strHelp + vbCrLf + "====="
+            strHelp = strHelp + vbCrLf + "Each time you calculate a loan"
+            strHelp = strHelp + vbCrLf + "or an investment a record is"
+            strHelp = strHelp + vbCrLf + "kept (up to 7 of them). This"
+            strHelp = strHelp + vbCrLf + "enables you to compare"
+            strHelp = strHelp + vbCrLf + "different results at the"
+            strHelp = strHelp + vbCrLf + "click of a button. Click the"
+            strHelp = strHelp + vbCrLf + "* to go back to the current"
+            strHelp = strHelp + vbCrLf + "calculation. Click the C "
+            strHelp = strHelp + vbCrLf + "button to clear the memorised"
+            strHelp = strHelp + vbCrLf + "results."
+            strHelp = strHelp + vbCrLf + ""
             txtHelp.Text = strHelp
         End If
 

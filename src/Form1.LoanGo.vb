@@ -105,7 +105,7 @@ Partial Public Class Form1
             flgLblPaymentEnabled = False
             flgLblTermEnabled = False
             Timer1.Enabled = False
-            MsgBox("The results or parameters did not make sense. This could be caused by an impossible value, a zero value or a negative value. Easyloan was unable to continue analysing this loan.", 48, "Invalid data.")
+            MsgBox("The results or parameters did not make sense. This could be caused by an impossible value, a zero value or a negative value. Easyloan was unable to continue analysing this loan.", MsgBoxStyle.Exclamation, "Invalid data.")
             New_Loan()
             Exit Sub
         End If
@@ -316,7 +316,7 @@ Partial Public Class Form1
         Display_Main()
         CloPB()
         ' This notice appears only when the term was cut to whole months above.
-        If flgAdjusted = True Then MsgBox("The Term calculated was not a whole number but has now been adjusted with the effect that the payment will have changed slightly.", 64, "Auto adjust.")
+        If flgAdjusted = True Then MsgBox("The Term calculated was not a whole number but has now been adjusted with the effect that the payment will have changed slightly.", MsgBoxStyle.Information, "Auto adjust.")
         timNewButton.Enabled = True
         ' The memory count advances only after the lists for the current slot have been filled.
         IncreaseNoOfMemories("Loan")

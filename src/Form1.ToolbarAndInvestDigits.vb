@@ -52,7 +52,7 @@ Partial Public Class Form1
                 End Select
             Else
                 'Memory
-                intMemorisedDisplayType = 0
+                intMemorisedDisplayType = enumTab.enumTab_Params
                 ' The position is reset here because the graph view moves picMemory to -1,-13.
                 picMemory.Left = 0
                 picMemory.Top = 0
@@ -148,7 +148,7 @@ Partial Public Class Form1
                 End Select
             Else
                 'Memory
-                intMemorisedDisplayType = 1
+                intMemorisedDisplayType = enumTab.enumTab_Results
 
                 ' This branch does not move or redraw picMemory. The chosen list view is
                 ' brought to the front and covers it, and picMemory keeps whatever position
@@ -289,7 +289,7 @@ Partial Public Class Form1
                 ' This reset undoes the graph view's -1,-13 offset.
                 picMemory.Top = 0
 
-                intMemorisedDisplayType = 2
+                intMemorisedDisplayType = enumTab.enumTab_Chart
 
                 lstMemory1.Visible = False
                 lstMemory2.Visible = False
@@ -381,7 +381,7 @@ Partial Public Class Form1
                 ' shown.
                 picMemory.Top = -13
 
-                intMemorisedDisplayType = 3
+                intMemorisedDisplayType = enumTab.enumTab_Graph
 
                 lstMemory1.Visible = False
                 lstMemory2.Visible = False
