@@ -30,9 +30,6 @@ Partial Public Class Form1
     ''' device file system because Windows CE has no drive letters.
     ''' </summary>
     Dim cn As New System.Data.SqlServerCe.SqlCeConnection("data source =\my documents\EasyFin.sdf ; SSCE:Database Password=DB_PASSWORD")
-    ''' <summary>
-    ''' This holds six strings, indexed 0 to 5.
-    ''' </summary>
     Dim Variable_Help(5) As String
     ''' <summary>
     ''' The executing assembly is captured once, when the form is constructed.
@@ -101,21 +98,9 @@ Partial Public Class Form1
     Dim HelpFont As New Font("Tahoma", 8, FontStyle.Bold)
     Dim GeneralFontBold8 As New Font("Tahoma", 8, FontStyle.Bold)
     Dim GeneralFontBoldUnderline8 As New Font("Tahoma", 8, FontStyle.Underline Or FontStyle.Bold)
-    ''' <summary>
-    ''' PiePV holds 9 by 4 strings, which is 36 slots with indexes 0 to 8 and 0 to 3.
-    ''' </summary>
     Dim PiePV(8, 3) As String
-    ''' <summary>
-    ''' PlV holds 251 by 3 strings, which is 753 slots.
-    ''' </summary>
     Dim PlV(250, 2) As String
-    ''' <summary>
-    ''' This holds three points, indexed 0 to 2.
-    ''' </summary>
     Dim ChartSlicePoints(2) As System.Drawing.Point
-    ''' <summary>
-    ''' Each of these three arrays holds 151 values, indexed 0 to 150.
-    ''' </summary>
     Dim Fn_Variable_2_Values(150) As Double
     Dim Fn_Variable_7_Values(150) As Double
     Dim Fn_Variable_9_Values(150) As Double

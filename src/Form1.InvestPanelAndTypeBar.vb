@@ -9,31 +9,6 @@ Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
 
-#Region " Subs & Functions "
-    'Declare Subs and Functions
-#Region " Invest Subs & Functions "
-
-    'New Invest
-    'Invest Flags
-    'Type
-
-    'Display File
-    '============DEFINE GDI GRAPHIS+++++++
-    'FROM MAIN
-
-
-
-    'This is a graphics object that we can use from any sub to paint/delete graphics on the tops screen. - It is for the FIN FUNCTIONS display - NOT STANDARD FUNCTIONS
-    'This is a graphics object that we can use from any sub to paint/delete graphics on the tops screen.
-    'This is a bitmap to draw the graphics
-    'This is a graphics object that we can use from any sub to paint/delete graphics on the tops screen.
-    'This is a graphics object that we can use from any sub to paint/delete graphics on the tops screen.
-    'GDI +++++++++++++++++++++++++++++
-    'FROM InvestGraph
-    'Graph Colours - i.e. graphics colours
-#End Region
-
-#End Region
 #Region " Code "
     'User Clicks on the Reduce button: Need to work out which value to reduce
 

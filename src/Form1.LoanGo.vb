@@ -302,7 +302,7 @@ Partial Public Class Form1
         IPB(20)
         ' The loan's values are no longer editable, and printing is allowed only after a full
         ' schedule exists.
-        flgPrintable = True '*FEATURE No.11 To allow printing
+        flgPrintable = True
         flgLblAmountEnabled = False
         flgLblRateEnabled = False
         flgLblPaymentEnabled = False

@@ -9,11 +9,6 @@ Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
 #Region " Windows Form Designer generated code "
-    ''' <summary>
-    ''' These WithEvents fields carry the Handles clauses of their event handlers. Assigning a new
-    ''' control to one of them moves those handlers to the new control and detaches them from the
-    ''' old one.
-    ''' </summary>
     Friend WithEvents fraInvestParams As System.Windows.Forms.Panel
     Friend WithEvents MainMenu1 As System.Windows.Forms.MainMenu
     Friend WithEvents lblV2 As System.Windows.Forms.Label
@@ -35,10 +30,6 @@ Partial Public Class Form1
     Friend WithEvents picFinCalc As System.Windows.Forms.PictureBox
     Friend WithEvents fraFinCalc As System.Windows.Forms.Panel
     Friend WithEvents txtInvPayment2 As System.Windows.Forms.TextBox
-    ''' <summary>
-    ''' Windows.Forms timers raise Tick on the UI thread. Handlers can update controls directly, but
-    ''' a slow handler blocks input and painting until it returns.
-    ''' </summary>
     Friend WithEvents timNewButton As System.Windows.Forms.Timer
     Friend WithEvents fraHelp As System.Windows.Forms.Panel
     Friend WithEvents picGraph As System.Windows.Forms.PictureBox
@@ -99,10 +90,6 @@ Partial Public Class Form1
     Dim strLblInvestRate As String
     Dim strLblInvestPayment As String
     Dim cmd As SqlCeCommand
-    ''' <summary>
-    ''' A SqlCeDataReader is valid only while its command's connection stays open. Close it before
-    ''' reusing cmd for another query.
-    ''' </summary>
     Dim dtr As SqlCeDataReader
     Dim strHelp As String
     Dim flgDisableEasyFinanceAsTrialExpired As Boolean
@@ -136,11 +123,6 @@ Partial Public Class Form1
     Dim flgInvestNewGreen As Boolean
     Dim intEasyFinanceFunctionSelected As Integer
     Dim dblResult As Double
-    ''' <summary>
-    ''' Bitmap and Graphics wrap native GDI resources that the garbage collector frees only on
-    ''' finalization. On a memory-limited device they are released by Dispose, and a Graphics must
-    ''' be disposed before the Bitmap it draws into.
-    ''' </summary>
     Dim PERSISTENT_BITMAP_DDB As System.Drawing.Bitmap
     Dim PERSISTENT_BITMAP_FV As System.Drawing.Bitmap
     Dim PERSISTENT_BITMAP_IPMT As System.Drawing.Bitmap
@@ -158,10 +140,6 @@ Partial Public Class Form1
     Dim PERSISTENT_BITMAP_Invest As System.Drawing.Bitmap
     Dim Fin_flgEqualsWasLastButtonPressed As Boolean
     Dim Fin_decimal_point As Boolean
-    ''' <summary>
-    ''' The operator strings start as Nothing. VB's = treats Nothing and "" as equal, but calling a
-    ''' method such as .Length on Nothing throws NullReferenceException.
-    ''' </summary>
     Dim Fin_stroperator As String
     Dim Fin_strThisValue As String
     Dim Fin_strLastValue As String
@@ -243,10 +221,6 @@ Partial Public Class Form1
     Dim PERSISTENT_BITMAP_Chart2 As System.Drawing.Bitmap
     Dim strFind As String
     Dim flgEqualsWasLastButtonPressed As Boolean
-    ''' <summary>
-    ''' Double cannot hold most decimal fractions exactly, so 0.1 + 0.2 gives 0.30000000000000004.
-    ''' Money values need rounding before display or equality tests.
-    ''' </summary>
     Dim dblRate As Double
     Dim dblTerm As Double
     Dim dblPayment As Double
@@ -339,10 +313,6 @@ Partial Public Class Form1
     Dim strLastLine As String
     Dim dblOTotal As Double
     Dim colM As System.Drawing.Color
-    ''' <summary>
-    ''' Color.FromArgb accepts only 0 to 255 per component and throws ArgumentException outside that
-    ''' range. Clamp computed values before building a colour from them.
-    ''' </summary>
     Dim RGB_RED As Integer
     Dim RGB_GREEN As Integer
     Dim RGB_BLUE As Integer
